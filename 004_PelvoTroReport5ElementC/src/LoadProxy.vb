@@ -1,0 +1,6 @@
+''' <summary>
+''' This class declares no members, so instances carry no state.
+''' </summary>
+Public Class LoadProxy
+
+End Class
