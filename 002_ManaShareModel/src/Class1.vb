@@ -10,6 +10,15 @@ Public Enum EMHandleResult
     handleContinue = 2          '继续
     handleFail = 4
     handleOK = 8
+    读取成功 = 16
+    读取失败 = 32
+    无需处理 = 64
+    success = 128
+    failure = 256
+    DOING = 512
+    OK = 1024
+    DateInvalid = 2048
+    Succeed = 4096
 End Enum
 
 ''' <summary>
