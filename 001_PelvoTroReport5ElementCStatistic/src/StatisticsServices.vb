@@ -4,6 +4,7 @@ Public Class StatisticsServices
 
     Public mGlobalTimer As GlobalTimer
     Public mStopReasonStatistics As StopReasonStatistics
+    Public mRealDataStatistics As RealDataStatistics
     Public mRegistry As MyRegistry
 
     Public Sub New()
@@ -39,6 +40,9 @@ Public Class StatisticsServices
         mStopReasonStatistics = New StopReasonStatistics
         mStopReasonStatistics.init(Me)
 
+        mRealDataStatistics = New RealDataStatistics
+        mRealDataStatistics.init(Me)
+
         mGlobalTimer.run()
 
     End Sub
@@ -54,8 +58,12 @@ Public Class StatisticsServices
         If Not mStopReasonStatistics Is Nothing Then
             mStopReasonStatistics.Dispose()
         End If
+        If Not mRealDataStatistics Is Nothing Then
+            mRealDataStatistics.Dispose()
+        End If
         mGlobalTimer = Nothing
         mStopReasonStatistics = Nothing
+        mRealDataStatistics = Nothing
     End Sub
 
 
@@ -69,9 +77,14 @@ Public Class StatisticsServices
                 mStopReasonStatistics.Dispose()
             End If
 
+            If Not mRealDataStatistics Is Nothing Then
+                mRealDataStatistics.Dispose()
+            End If
+
         End If
         mGlobalTimer = Nothing
         mStopReasonStatistics = Nothing
+        mRealDataStatistics = Nothing
         mRegistry = Nothing
     End Sub
 
