@@ -1,4 +1,4 @@
-Imports DBProxy.Entitys
+Imports PelvoTro.Report5ElementC.Entitys
 
 Public Class FMConfig
 
@@ -72,7 +72,7 @@ Public Class FMConfig
     End Sub
 
     Private Sub saveData()
-        With New DBProxy.ConfigProxy
+        With New ConfigProxy
             .setApplicationSettingValue("reportTime", CInt(Me.xTimeSelector.SelectedTime.TotalMinutes))
             ' The report time is written to both the application setting and the registry, so both
             ' must be changed together.

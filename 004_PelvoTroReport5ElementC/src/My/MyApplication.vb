@@ -1,5 +1,16 @@
 Namespace My
     Partial Class MyApplication
+        Private Shared ReadOnly _Log As New Global.Microsoft.VisualBasic.Logging.Log
+
+        ''' <summary>
+        ''' One log for every thread: Mono gives each thread's My.Application a log of its own, whose
+        ''' file writers collide on the one log file and throw.
+        ''' </summary>
+        Public Shadows ReadOnly Property Log() As Global.Microsoft.VisualBasic.Logging.Log
+            Get
+                Return _Log
+            End Get
+        End Property
 
         Private Sub MyApplication_Startup(sender As System.Object, e As Microsoft.VisualBasic.ApplicationServices.StartupEventArgs) Handles Me.Startup
 
