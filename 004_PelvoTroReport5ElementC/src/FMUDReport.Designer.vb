@@ -70,13 +70,13 @@ Partial Class FMUDReport
         'ReportViewer1
         '
         Me.ReportViewer1.Dock = System.Windows.Forms.DockStyle.Fill
-        ReportDataSource1.Name = "ETPMAII_PLC5_Data"
+        ReportDataSource1.Name = "ETPMAII_PLC1_Data"
         ReportDataSource1.Value = Me.ETPMAII_PLC_DataBindingSource
-        ReportDataSource2.Name = "ETPMAII_PLC6_Data"
+        ReportDataSource2.Name = "ETPMAII_PLC2_Data"
         ReportDataSource2.Value = Me.ETPMAII_PLC_DataBindingSource
-        ReportDataSource3.Name = "ETPMAII_PLC7_Data"
+        ReportDataSource3.Name = "ETPMAII_PLC3_Data"
         ReportDataSource3.Value = Me.ETPMAII_PLC_DataBindingSource
-        ReportDataSource4.Name = "ETPMAII_PLC8_Data"
+        ReportDataSource4.Name = "ETPMAII_PLC4_Data"
         ReportDataSource4.Value = Me.ETPMAII_PLC_DataBindingSource
         ReportDataSource5.Name = "ETPMAII_PLC9_Data"
         ReportDataSource5.Value = Me.ETPMAII_PLC_DataBindingSource

@@ -117,7 +117,7 @@ Public Class FMUDReport
 
 
         Catch ex As Exception
-            My.Application.Log.WriteException(ex, , "Userdefind report load data")
+            My.Application.Log.WriteException(ex, TraceEventType.Error, "Userdefind report load data")
             MsgBox("Load data error:" & ex.Message, , My.Application.Info.Title)
         Finally
             ' This also runs after the early Returns, so the button is always re-enabled.

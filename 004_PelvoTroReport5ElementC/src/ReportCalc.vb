@@ -26,6 +26,14 @@ Public Class ReportParameterCalc
         End Get
     End Property
 
+    ''' <summary>
+    ''' Widens the span of the report to take in this reading's time.
+    ''' </summary>
+    Public Sub setSaveTime(ByVal pSaveTime As Date)
+        If pSaveTime < _ActualBeginTime Then _ActualBeginTime = pSaveTime
+        If pSaveTime > _ActualEndTime Then _ActualEndTime = pSaveTime
+    End Sub
+
     Public Sub addUpTimeSecond(ByVal pSecond As Integer)
         Me._UpTimeSecond += pSecond
     End Sub

@@ -40,11 +40,11 @@ Public Class ReportExport : Implements IDisposable
     ''' </summary>
     Function checkThread() As HandleResult(Of String)
         If pWeekThread IsNot Nothing AndAlso pWeekThread.IsAlive Then
-            Return New HandleResult(Of String)(EMHandleResult.DateInvalid, "week report")
+            Return New HandleResult(Of String)(EMHandleResult.DOING, "week report")
         ElseIf pMonthThread IsNot Nothing AndAlso pMonthThread.IsAlive Then
-            Return New HandleResult(Of String)(EMHandleResult.DateInvalid, "month report")
+            Return New HandleResult(Of String)(EMHandleResult.DOING, "month report")
         ElseIf pDayThread IsNot Nothing AndAlso pDayThread.IsAlive Then
-            Return New HandleResult(Of String)(EMHandleResult.DateInvalid, "day report")
+            Return New HandleResult(Of String)(EMHandleResult.DOING, "day report")
         End If
         Return New HandleResult(Of String)(EMHandleResult.OK)
     End Function
