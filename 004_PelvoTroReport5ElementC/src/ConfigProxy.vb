@@ -20,6 +20,9 @@ Public Class ConfigProxy
     Public Sub saveAppConfig()
         ' Passing True forces every section to be written, not only the modified ones.
         _Config.Save(ConfigurationSaveMode.Modified, True)
+        ' Mono writes a later save of the same Configuration from the file as first read, which
+        ' drops what was saved before; the next change starts from the saved file.
+        _Config = ConfigurationManager.OpenExeConfiguration(ConfigurationUserLevel.None)
     End Sub
     ''' <summary>
     ''' 读取配置值
