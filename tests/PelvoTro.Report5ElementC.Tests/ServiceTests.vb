@@ -16,8 +16,10 @@ Public Class ServiceTests
     Private ReadOnly _ReportTime As Integer = CInt(Date.Now.AddHours(-2).TimeOfDay.TotalMinutes)
 
     Public Sub New()
-        useTestConfig(PelvoTro.Report5ElementC.StatisticsServices.My.MySettings.Default)
+        PelvoTro.Report5ElementC.StatisticsServices.My.MySettings.Default("myConnectionString1") = TestConnectionString
         clearTables()
+        ' Both programs log here in one process: the service writes a log file of its own.
+        PelvoTro.Report5ElementC.StatisticsServices.My.Application.Log.DefaultFileLogWriter.BaseFileName = "service"
         _Registry.saveValue("reportTime", _ReportTime)
         _Registry.saveValue("myConnectionString", TestConnectionString)
         serviceCall("OnStart", New Object() {New String() {}})

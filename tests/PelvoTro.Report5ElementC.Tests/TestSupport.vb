@@ -33,6 +33,10 @@ Module TestSupport
         End Using
     End Function
 
+    Public Function reportDay(ByVal pDay As Date) As Integer
+        Return pDay.Year * 10000 + pDay.Month * 100 + pDay.Day
+    End Function
+
     Public Sub clearTables()
         sql("DELETE FROM StopReason")
         For i As Integer = 1 To 4
@@ -77,7 +81,8 @@ Module TestSupport
                         vMessages.Add(CStr(vText.GetValue(vForm)))
                         vForm.DialogResult = DialogResult.Yes
                     ElseIf pAnswer IsNot Nothing Then
-                        pAnswer(vForm)
+                        ' Posted, so that a message box it opens meets a timer that still ticks.
+                        vForm.BeginInvoke(pAnswer, vForm)
                     End If
                 Next
             End Sub
@@ -90,3 +95,36 @@ Module TestSupport
         Return vMessages
     End Function
 End Module
+
+''' <summary>
+''' A desktop test: the program's settings read the test .config as built, which is put back
+''' afterwards; the shared objects that init makes are there; the tables start empty.
+''' </summary>
+Public MustInherit Class DesktopTest
+    Implements IDisposable
+
+    Protected Sub New()
+        restoreConfig()
+        clearTables()
+        App.mAppEvents = New App.MyAppEvents
+        App.mConnectionManager = New ConnectionManager
+        App.mRegistry = New MyRegistry
+    End Sub
+
+    ''' <summary>
+    ''' Puts the test .config back as built (the build copies app.config beside it as test.config)
+    ''' and reads the settings from it again.
+    ''' </summary>
+    Protected Sub restoreConfig()
+        IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "test.config"), AppDomain.CurrentDomain.SetupInformation.ConfigurationFile, True)
+        useTestConfig(App.MySettings.Default)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each vForm As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            vForm.Dispose()
+        Next
+        App.disposeGlobal(True)
+        restoreConfig()
+    End Sub
+End Class
