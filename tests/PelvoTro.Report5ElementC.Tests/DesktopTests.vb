@@ -115,7 +115,6 @@ Public Class DesktopTests
         invoke(vApplication, "MyApplication_UnhandledException", vApplication, vArguments)
 
         Assert.False(vArguments.ExitApplication)
-        vApplication.Log.DefaultFileLogWriter.Flush()
         Assert.Contains("lost reading", IO.File.ReadAllText(vApplication.Log.DefaultFileLogWriter.FullLogFileName))
     End Sub
 End Class
