@@ -54,8 +54,9 @@ Public Class FMPeriodReport
             .SetParameters(New ReportParameter("Period", lBegin & " - " & lEnd))
             For i As Integer = 1 To My.Settings.allLine.Count
                 Dim lLineName As String = My.Settings.allLine(i - 1)
-                .SetParameters(New ReportParameter(String.Format("ShowChart{0}", i), Array.IndexOf(lDisplayLine, lLineName) >= 0))
-                If Array.IndexOf(lDisplayLine, lLineName) < 0 Then Continue For
+                Dim lShow As Boolean = Array.IndexOf(lDisplayLine, lLineName) >= 0
+                .SetParameters(New ReportParameter(String.Format("ShowChart{0}", i), lShow))
+                If Not lShow Then Continue For
 
                 Dim lCalc As New ReportParameterCalc(i, lLineName, CInt(lEnd.Subtract(lBegin).TotalDays))
                 setData(String.Format("ETPMAII_PLC{0}_Data", i), loadLine(i, lBegin, lEnd, lCalc))

@@ -1,4 +1,3 @@
-Imports System.Reflection
 Imports PelvoTro.Report5ElementC.Entitys
 Imports Service = PelvoTro.Report5ElementC.StatisticsServices.StatisticsServices
 
@@ -22,18 +21,14 @@ Public Class ServiceTests
         PelvoTro.Report5ElementC.StatisticsServices.My.Application.Log.DefaultFileLogWriter.BaseFileName = "service"
         _Registry.saveValue("reportTime", _ReportTime)
         _Registry.saveValue("myConnectionString", TestConnectionString)
-        serviceCall("OnStart", New Object() {New String() {}})
+        invoke(_Service, "OnStart", New Object() {New String() {}})
         ' The tests run the jobs themselves instead of waiting for the clock.
         _Service.mGlobalTimer.mHalt = True
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        serviceCall("OnStop", New Object() {})
+        invoke(_Service, "OnStop")
         Assert.Null(_Service.mRealDataStatistics)
-    End Sub
-
-    Private Sub serviceCall(ByVal pName As String, ByVal pArguments() As Object)
-        GetType(Service).GetMethod(pName, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(_Service, pArguments)
     End Sub
 
     Private Function reportDay() As Integer
