@@ -7,6 +7,7 @@ Imports Service = PelvoTro.Report5ElementC.StatisticsServices.StatisticsServices
 Public Class ServiceTests
     Implements IDisposable
 
+    Private ReadOnly _MachineValues As New MachineValues
     Private ReadOnly _Service As New Service
     Private ReadOnly _Registry As New MyRegistry
     ''' <summary>
@@ -27,7 +28,11 @@ Public Class ServiceTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        invoke(_Service, "OnStop")
+        Try
+            invoke(_Service, "OnStop")
+        Finally
+            _MachineValues.Dispose()
+        End Try
         Assert.Null(_Service.mRealDataStatistics)
     End Sub
 

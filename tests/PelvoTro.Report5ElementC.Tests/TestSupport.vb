@@ -103,6 +103,8 @@ End Module
 Public MustInherit Class DesktopTest
     Implements IDisposable
 
+    Private ReadOnly _MachineValues As New MachineValues
+
     Protected Sub New()
         restoreConfig()
         clearTables()
@@ -121,10 +123,42 @@ Public MustInherit Class DesktopTest
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each vForm As Form In Application.OpenForms.Cast(Of Form).ToArray()
-            vForm.Dispose()
-        Next
-        App.disposeGlobal(True)
-        restoreConfig()
+        Try
+            For Each vForm As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                vForm.Dispose()
+            Next
+            App.disposeGlobal(True)
+            restoreConfig()
+        Finally
+            _MachineValues.Dispose()
+        End Try
+    End Sub
+End Class
+
+''' <summary>
+''' The machine's registry values that the tests change (under HKLM\SOFTWARE\PelvoTro\Report5Element_DA,
+''' where the statistics service reads them): kept when made, put back when disposed; a value that
+''' was not there is removed again.
+''' </summary>
+Public Class MachineValues
+    Implements IDisposable
+
+    Private Const KeyName As String = "SOFTWARE\PelvoTro\Report5Element_DA"
+    Private ReadOnly _Values As New Dictionary(Of String, Object)
+
+    Public Sub New()
+        Using vKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName)
+            For Each vName As String In {"myConnectionString", "reportTime"}
+                _Values(vName) = vKey?.GetValue(vName)
+            Next
+        End Using
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Using vKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
+            For Each vValue In _Values
+                If vValue.Value Is Nothing Then vKey.DeleteValue(vValue.Key, False) Else vKey.SetValue(vValue.Key, vValue.Value)
+            Next
+        End Using
     End Sub
 End Class
