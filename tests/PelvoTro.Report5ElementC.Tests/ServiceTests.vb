@@ -1,4 +1,3 @@
-Imports PelvoTro.Report5ElementC.Entitys
 Imports Service = PelvoTro.Report5ElementC.StatisticsServices.StatisticsServices
 
 ''' <summary>
@@ -7,9 +6,8 @@ Imports Service = PelvoTro.Report5ElementC.StatisticsServices.StatisticsServices
 Public Class ServiceTests
     Implements IDisposable
 
-    Private ReadOnly _MachineValues As New MachineValues
+    Private ReadOnly _Registry As New MachineValues
     Private ReadOnly _Service As New Service
-    Private ReadOnly _Registry As New MyRegistry
     ''' <summary>
     ''' A report time two hours ago, so the whole last hour lies in today's report window.
     ''' </summary>
@@ -31,7 +29,7 @@ Public Class ServiceTests
         Try
             invoke(_Service, "OnStop")
         Finally
-            _MachineValues.Dispose()
+            _Registry.Dispose()
         End Try
         Assert.Null(_Service.mRealDataStatistics)
     End Sub

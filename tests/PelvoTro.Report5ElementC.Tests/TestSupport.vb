@@ -136,29 +136,25 @@ Public MustInherit Class DesktopTest
 End Class
 
 ''' <summary>
-''' The machine's registry values that the tests change (under HKLM\SOFTWARE\PelvoTro\Report5Element_DA,
-''' where the statistics service reads them): kept when made, put back when disposed; a value that
-''' was not there is removed again.
+''' The program's registry (MyRegistry), keeping the values that the tests change there, where the
+''' statistics service reads them: put back when disposed, and a value that was not there is removed
+''' again.
 ''' </summary>
 Public Class MachineValues
+    Inherits MyRegistry
     Implements IDisposable
 
-    Private Const KeyName As String = "SOFTWARE\PelvoTro\Report5Element_DA"
     Private ReadOnly _Values As New Dictionary(Of String, Object)
 
     Public Sub New()
-        Using vKey = Microsoft.Win32.Registry.LocalMachine.OpenSubKey(KeyName)
-            For Each vName As String In {"myConnectionString", "reportTime"}
-                _Values(vName) = vKey?.GetValue(vName)
-            Next
-        End Using
+        For Each vName As String In {"myConnectionString", "reportTime"}
+            _Values(vName) = readValue(vName)
+        Next
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        Using vKey = Microsoft.Win32.Registry.LocalMachine.CreateSubKey(KeyName)
-            For Each vValue In _Values
-                If vValue.Value Is Nothing Then vKey.DeleteValue(vValue.Key, False) Else vKey.SetValue(vValue.Key, vValue.Value)
-            Next
-        End Using
+        For Each vValue In _Values
+            If vValue.Value Is Nothing Then getMyKey(True).DeleteValue(vValue.Key, False) Else saveValue(vValue.Key, vValue.Value)
+        Next
     End Sub
 End Class
