@@ -13,6 +13,8 @@ namespace PelvoTro.Report5ElementC.Entitys
             : base(SupportDb.SqlServer, pConnectionString)
         {
             mTableName = pTableName;
+            // The index is read back from a name of the form PMAII_PLC{index}_Data_Statistics.
+            int.TryParse(pTableName.Replace("PMAII_PLC", "").Replace("_Data_Statistics", ""), out _TableIndex);
         }
         public DAPMAII_PLC_Data_Statistics(int pTableIndex, string pConnectionString)
             : base(SupportDb.SqlServer, pConnectionString)

@@ -21,22 +21,29 @@ namespace PelvoTro.Report5ElementC.Entitys
         /// </summary>
         public void saveValue(String pName, Object pValue)
         {
-            RegistryKey key2 = this.getMyKey(true);
-            key2.SetValue(pName, pValue);
+            using (RegistryKey key2 = this.getMyKey(true))
+            {
+                key2.SetValue(pName, pValue);
+            }
         }
 
         public Object readValue(String pName)
         {
-            RegistryKey key2 = this.getMyKey(false);
-            return key2.GetValue(pName);
+            using (RegistryKey key2 = this.getMyKey(false))
+            {
+                return key2.GetValue(pName);
+            }
         }
         /// <summary>
         /// A value that is missing or unreadable gives the default rather than null.
         /// </summary>
         public Object readValue(String pName, Object pDefaultValue)
         {
-            RegistryKey key2 = this.getMyKey(false);
-            Object tmpObject = key2.GetValue(pName);
+            Object tmpObject;
+            using (RegistryKey key2 = this.getMyKey(false))
+            {
+                tmpObject = key2.GetValue(pName);
+            }
             if (tmpObject == null)
             {
                 return pDefaultValue;

@@ -54,6 +54,11 @@ namespace PelvoTro.Report5ElementC.Entitys.Tests
             Assert.Equal(200.0, Convert.ToDouble(Sql("SELECT fActualThroughput FROM PMAII_PLC2_Data_Statistics")));
             Assert.Equal(Day, Convert.ToDateTime(Sql("SELECT fSaveTime FROM PMAII_PLC2_Data_Statistics")));
             Assert.Equal(2, Convert.ToInt32(Sql("SELECT COUNT(*) FROM PMAII_PLC2_Data WHERE fStatistics = @p0", true)));
+
+            // Made from the table's name, it rolls up the raw table of the same line.
+            using (var statistics = new DAPMAII_PLC_Data_Statistics("PMAII_PLC2_Data_Statistics", Db))
+                statistics.statistics(Day.AddMinutes(30), Day.AddMinutes(60));
+            Assert.Equal(900.0, Convert.ToDouble(Sql("SELECT fActualThroughput FROM PMAII_PLC2_Data_Statistics WHERE fSaveTime = @p0", Day.AddMinutes(30))));
         }
 
         [Fact]
