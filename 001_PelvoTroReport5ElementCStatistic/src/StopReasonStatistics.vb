@@ -60,8 +60,8 @@ Public Class StopReasonStatistics
             _ReportDay = _ReportDate.Year * 10000 + _ReportDate.Month * 100 + _ReportDate.Day
             _Begin = _ReportDate.Date.AddMinutes(_ReportTime)
             _EndTime = _ReportDate.Date.AddDays(1).AddMinutes(_ReportTime)
-            ' The dictionary is built once and then kept. A line whose first read fails is never
-            ' added, and later cycles only read lines already in it.
+            ' The dictionary is built once and then kept. A line whose first read fails, or that
+            ' the first cycle did not reach, is loaded again on a later cycle.
             If _PLCDataListDict Is Nothing Then
                 _PLCDataListDict = New Dictionary(Of Integer, DBList(Of ETPMAII_PLC_Data))
                 ' Line numbers are stored as strings in the settings and used as Integer keys.
@@ -86,6 +86,13 @@ Public Class StopReasonStatistics
                     Dim _result As HandleResult(Of DBList(Of ETPMAII_PLC_Data)) = Me.readLineData(_LineIndex, _LastData)
                     If _result.mResult = EMHandleResult.读取成功 Then
                         Me._PLCDataListDict(_LineIndex).AddRange(_result.mValue)
+                    End If
+                Next
+                For Each _LineIndex As String In My.Settings.allLine
+                    Dim _Line As Integer
+                    If Integer.TryParse(_LineIndex, _Line) AndAlso Not Me._PLCDataListDict.ContainsKey(_Line) Then
+                        Dim _Result As HandleResult(Of DBList(Of ETPMAII_PLC_Data)) = Me.initLineData(_Line)
+                        If _Result.mResult = EMHandleResult.读取成功 Then Me._PLCDataListDict.Add(_Line, _Result.mValue)
                     End If
                 Next
             End If

@@ -62,6 +62,24 @@ Public Class ServiceTests
     End Sub
 
     <Fact>
+    Public Sub LineTheFirstCycleDidNotLoadIsLoadedLater()
+        Dim vSettings = PelvoTro.Report5ElementC.StatisticsServices.My.MySettings.Default
+        Dim vLines = vSettings.allLine
+        ' The first cycle stops at the bad entry, before line 2.
+        vSettings("allLine") = New Specialized.StringCollection From {"1", "x", "2"}
+        Try
+            _Service.mStopReasonStatistics.run(Nothing, EventArgs.Empty)
+            addReading(2, Date.Now.AddMinutes(-10), 10)
+            addReading(2, Date.Now.AddMinutes(-9), 500)
+            _Service.mStopReasonStatistics.run(Nothing, EventArgs.Empty)
+
+            Assert.Equal(1, count("StopReason", "fPLCNum = @p0", 2))
+        Finally
+            vSettings("allLine") = vLines
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub UnreachableDatabaseSkipsTheCycle()
         addReading(2, Date.Now.AddMinutes(-10), 10)
         addReading(2, Date.Now.AddMinutes(-9), 500)
