@@ -79,10 +79,11 @@ Public Class GlobalTimer
             Dim lv_lastHalfHour As TimeSpan = lv_Now.Subtract(_hourLast)
             Dim lv_lastHalfMinute As TimeSpan = lv_Now.Subtract(_halfMinuteLast)
 
-            ' The one-second gap keeps a second tick that lands in the same second 0 or 30 from
-            ' firing twice.
-            If lv_lastHalfMinute.TotalSeconds > 1 Then
-                If lv_Now.Second = 0 OrElse lv_Now.Second = 30 Then
+            ' A tick in the first two seconds of a half minute fires, so a tick that skips second 0
+            ' or 30 still fires at the next second; the two-second gap keeps a second tick in
+            ' those two seconds from firing again.
+            If lv_lastHalfMinute.TotalSeconds > 2 Then
+                If lv_Now.Second Mod 30 < 2 Then
                     If Not eOverHalfMinuteEvent Is Nothing Then
                         _halfMinuteLast = lv_Now
                         System.Threading.ThreadPool.QueueUserWorkItem(AddressOf Me.raiseHalfMinute)

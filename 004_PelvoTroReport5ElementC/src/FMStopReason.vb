@@ -109,8 +109,8 @@ Public Class FMStopReason
                     stopSecond += My.MySettings.Default.insertDataIntervalSecond
                     plcData.mStopSecond = stopSecond
                 Else
-                    ' A stop is recorded only when a running sample follows it. fMinutes is
-                    ' floored, so 50 seconds stopped gives 0.
+                    ' A stop is recorded when a running sample follows it, or at the end of the
+                    ' window. fMinutes is floored, so 50 seconds stopped gives 0.
                     If stopReason IsNot Nothing Then
                         stopReason.fMinutes = CInt(Math.Floor(stopSecond / 60))
                         stopReasonList.Add(stopReason)
@@ -120,6 +120,10 @@ Public Class FMStopReason
                     stopSecond = 0
                 End If
             Next
+            If stopReason IsNot Nothing Then
+                stopReason.fMinutes = CInt(Math.Floor(stopSecond / 60))
+                stopReasonList.Add(stopReason)
+            End If
         End Using
         Return New HandleResult(Of List(Of ETStopReason))(EMHandleResult.Success, stopReasonList)
     End Function

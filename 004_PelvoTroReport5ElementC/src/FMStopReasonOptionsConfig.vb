@@ -38,7 +38,8 @@ Public Class FMStopReasonOptionsConfig
             configProxy.setApplicationSettingValue("stopReason", stopReason)
             My.Settings.Reload()
         Catch ex As Exception
-
+            My.Application.Log.WriteException(ex, TraceEventType.Error, "FMStopReasonOptionsConfig.xSave_Click")
+            MsgBox("Save error：" & ex.Message, MsgBoxStyle.OkOnly, My.Application.Info.Title)
         Finally
             xSave.Enabled = True
         End Try

@@ -190,6 +190,7 @@ Public Class FMUDReport
             Return
         End If
         Me._beginTime = xDateTimeBegin.Value.AddMinutes(My.Settings.reportTime)
+        Me._endTime = xDateTimeEnd.Value.AddMinutes(My.Settings.reportTime)
     End Sub
 
     Private Sub xDateTimeEnd_ValueChanged(sender As Object, e As EventArgs) Handles xDateTimeEnd.ValueChanged
@@ -200,6 +201,7 @@ Public Class FMUDReport
             MsgBox("End date cannot small than begin date", , My.Application.Info.Title)
             Return
         End If
+        Me._beginTime = xDateTimeBegin.Value.AddMinutes(My.Settings.reportTime)
         Me._endTime = xDateTimeEnd.Value.AddMinutes(My.Settings.reportTime)
     End Sub
 End Class

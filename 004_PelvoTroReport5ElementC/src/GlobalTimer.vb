@@ -54,9 +54,10 @@ Public Class GlobalTimer
             _doing = True
             Dim now As Date = Date.Now
             Dim ts = (now.Subtract(_halfMinuteLast))
-            ' Requiring over one second since the last fire stops two ticks landing in the same
-            ' :00 or :30 second from firing twice.
-            If ts.TotalSeconds > 1 AndAlso (now.Second = 0 OrElse now.Second = 30) Then
+            ' A tick in the first two seconds of a half minute fires, so a tick that skips :00 or
+            ' :30 still fires at the next second; over two seconds since the last fire stops a
+            ' second tick in those two seconds from firing again.
+            If ts.TotalSeconds > 2 AndAlso now.Second Mod 30 < 2 Then
                 If Not eOverHalfMinuteEvent Is Nothing Then
                     ' The last time only advances when a listener is attached.
                     _halfMinuteLast = now

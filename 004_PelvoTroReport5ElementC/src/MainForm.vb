@@ -189,8 +189,8 @@ Public Class MainForm
     Private Sub xUDReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xUDReport.Click
         If My.User.IsAuthenticated Then
             ' Checks the backing field so that a closed report form is not recreated just to test
-            ' for it; an open one is brought to the front.
-            If My.Forms.m_FMUDReport IsNot Nothing Then
+            ' for it; an open one is brought to the front, a closed one is made and shown anew.
+            If My.Forms.m_FMUDReport IsNot Nothing AndAlso Not My.Forms.m_FMUDReport.IsDisposed Then
                 FMUDReport.Activate()
                 Return
             End If
@@ -206,9 +206,10 @@ Public Class MainForm
     End Sub
 
     Private Sub Office2007StartButton1_DoubleClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Office2007StartButton1.DoubleClick
-        Dim vFrm As New FrmAbout
-        vFrm.ShowDialog()
-        vFrm.Close()
+        Using vFrm As New FrmAbout
+            vFrm.ShowDialog()
+            vFrm.Close()
+        End Using
     End Sub
 
     Private Sub xCreateData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xCreateData.Click
@@ -226,7 +227,9 @@ Public Class MainForm
     ''' </summary>
     Private Function getNext(ByVal pKey As String, ByVal pMin As Integer, ByVal pMax As Integer, ByVal pSpeed As Integer)
         Dim vDirect As Integer = 0
-        Dim vRandom As New Random
+        ' One generator for all calls: new ones made within the same millisecond give the same
+        ' numbers.
+        Static vRandom As New Random
         ' The first call for a key only seeds a start value, which can never equal pMax because
         ' the upper bound of Next is exclusive.
         If Not _targetDict.ContainsKey(pKey) Then

@@ -9,10 +9,10 @@ Public Class ReportParameterCalc
     Public ReadOnly Property mTotalizedFlow() As Double '累计产量
         Get
             If Me._TimeRangeDay = 1 Then
-                ' The count is samples per hour, rounded to an Integer.
+                ' The count is samples per hour, 0.5 with 7200 s.
                 ' insertDataIntervalSecond must be positive and at most 7200. For example, 60
                 ' s gives 60 samples, and a sum of 120000 gives 120000 / 60 / 1000 = 2 tons.
-                Dim tmpAllCount As Integer = 3600 / My.Settings.insertDataIntervalSecond
+                Dim tmpAllCount As Double = 3600 / My.Settings.insertDataIntervalSecond
 
                 Return Math.Round(mAllThroughput / tmpAllCount / 1000, 2)
             End If

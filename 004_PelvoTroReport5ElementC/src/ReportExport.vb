@@ -49,26 +49,32 @@ Public Class ReportExport : Implements IDisposable
         Return New HandleResult(Of String)(EMHandleResult.OK)
     End Function
     Sub exportDayReport()
-        ' Old readings are removed before the operator dialog, so the purge runs even if the
-        ' export later fails.
-        clearOldData()
-        Dim lResult As HandleResult(Of String)
-        Using FMStopReason
-            ' The stop reasons are for the previous day. This must be set before ShowDialog
-            ' blocks.
-            FMStopReason.mStopReasonTime = Date.Now.AddDays(-1)
-            FMStopReason.ShowDialog()
-            FMStopReason.Close()
-        End Using
+        ' It runs on a thread of its own, where an uncaught error would end the program.
+        Try
+            ' Old readings are removed before the operator dialog, so the purge runs even if the
+            ' export later fails.
+            clearOldData()
+            Dim lResult As HandleResult(Of String)
+            Using FMStopReason
+                ' The stop reasons are for the previous day. This must be set before ShowDialog
+                ' blocks.
+                FMStopReason.mStopReasonTime = Date.Now.AddDays(-1)
+                FMStopReason.ShowDialog()
+                FMStopReason.Close()
+            End Using
 
-        ' The Using block disposed the default instance. Clearing it lets the next run get a new
-        ' form.
-        FMStopReason = Nothing
-        Using FMDayReport
-            lResult = FMDayReport.exportReport()
-            MsgBox(lResult.mValue, MsgBoxStyle.OkOnly, My.Application.Info.Title)
-        End Using
-        FMDayReport = Nothing
+            ' The Using block disposed the default instance. Clearing it lets the next run get a new
+            ' form.
+            FMStopReason = Nothing
+            Using FMDayReport
+                lResult = FMDayReport.exportReport()
+                MsgBox(lResult.mValue, MsgBoxStyle.OkOnly, My.Application.Info.Title)
+            End Using
+            FMDayReport = Nothing
+        Catch ex As Exception
+            My.Application.Log.WriteException(ex, TraceEventType.Error, "ReportExport.exportDayReport")
+            MsgBox("Export error：" & ex.Message, MsgBoxStyle.OkOnly, My.Application.Info.Title)
+        End Try
 
     End Sub
     Sub exportWeekReport()

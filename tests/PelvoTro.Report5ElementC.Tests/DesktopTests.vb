@@ -96,6 +96,16 @@ Public Class DesktopTests
     End Sub
 
     <Fact>
+    Public Sub UserDefinedReportOpensAgainAfterItIsClosed()
+        startMainForm("admin")
+        click(App.mMainForm, "xUDReport_Click")
+        App.MyProject.Forms.m_FMUDReport.Close()
+        click(App.mMainForm, "xUDReport_Click")
+
+        Assert.True(App.MyProject.Forms.m_FMUDReport.Visible)
+    End Sub
+
+    <Fact>
     Public Sub AboutShowsTheProgramsNameVersionAndDescription()
         Dim vShown As New List(Of String)
         answering(Sub() click(New MainForm, "Office2007StartButton1_DoubleClick"),

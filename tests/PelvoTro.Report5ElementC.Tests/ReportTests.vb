@@ -93,6 +93,27 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub UserDefinedReportLoadsTheDatesShownAfterARefusedOne()
+        sql("INSERT INTO PMAII_PLC1_Data_Statistics (fActualThroughput, fSaveTime) VALUES (700, @p0)", Date.Today.AddDays(-45).AddHours(12))
+        Dim vForm As New FMUDReport
+        Dim vRows As Func(Of IEnumerable(Of ETPMAII_PLC_Data_Statistics)) = Function() DirectCast(vForm.ReportViewer1.LocalReport.DataSources("ETPMAII_PLC1_Data").Value, IEnumerable(Of ETPMAII_PLC_Data_Statistics))
+        Dim vMessages = answering(
+            Sub()
+                vForm.Show()
+                vForm.xDateTimeEnd.Value = Date.Today.AddDays(-40)
+                vForm.xDateTimeBegin.Value = Date.Today.AddDays(-50)
+                click(vForm, "xLoad_Click")
+                Assert.Equal(700.0F, Assert.Single(vRows()).fActualThroughput)
+                vForm.xDateTimeBegin.Value = Date.Today.AddDays(-35)
+                vForm.xDateTimeEnd.Value = Date.Today.AddDays(-30)
+                click(vForm, "xLoad_Click")
+                Assert.Empty(vRows())
+            End Sub)
+
+        Assert.Equal({"End date cannot small than begin date", "Begin date cannot big than end date"}, vMessages)
+    End Sub
+
+    <Fact>
     Public Sub DailyExportClearsOldReadingsAsksForYesterdaysStopsAndExports()
         addReading(2, Date.Now.AddYears(-1).AddDays(-1), 500)
         addReading(2, Date.Now.AddDays(-1), 500)
@@ -106,6 +127,11 @@ Public Class ReportTests
         Assert.Equal(1, count("PMAII_PLC2_Data"))
         Assert.Equal(Date.Today.AddDays(-1), vAsked.Date)
         Assert.StartsWith("Day report is exported to ", Assert.Single(vMessages))
+
+        ' With the database out of reach, the export says so instead of ending the program.
+        Call New ConfigProxy().saveConnectionString(ConstDefine.cMainDatabase, "Data Source=127.0.0.1,1;Initial Catalog=Report5ElementC;User ID=sa;Password=report5;Connect Timeout=3")
+        App.mConnectionManager = New ConnectionManager
+        Assert.StartsWith("Export error", Assert.Single(answering(Sub() Call New ReportExport().exportDayReport())))
     End Sub
 
     <Fact>

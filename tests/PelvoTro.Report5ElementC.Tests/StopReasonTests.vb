@@ -15,6 +15,8 @@ Public Class StopReasonTests
         Next
         ' A stopped run before the report day starts belongs to the day before.
         addReading(2, vDay.AddMinutes(App.Settings.reportTime - 5), 0)
+        ' A stop still open where the report day ends.
+        addReading(2, vDay.AddDays(1).AddMinutes(App.Settings.reportTime - 1), 0)
         Dim vForm As New FMStopReason With {.mStopReasonTime = vDay}
         Dim vMessages = answering(
             Sub()
@@ -23,7 +25,7 @@ Public Class StopReasonTests
                 click(vForm, "xTest_Click")
                 invoke(vForm, "loadData")
                 Dim vList = DirectCast(vForm.ETStopReasonBindingSource.DataSource, List(Of ETStopReason))
-                Assert.Equal({2, 1}, vList.Select(Function(p) p.fMinutes))
+                Assert.Equal({2, 1, 1}, vList.Select(Function(p) p.fMinutes))
                 vList(0).fStatus1 = App.Settings.stopReason(2)
                 click(vForm, "xSave_Click")
             End Sub)
@@ -31,7 +33,7 @@ Public Class StopReasonTests
         Assert.Equal({App.Resources.rsSuccessfullySaved}, vMessages)
         Assert.Same(App.Settings.stopReason, vForm.FStatus1DataGridViewTextBoxColumn.DataSource)
         Assert.Equal(App.Settings.stopReason(2), sql("SELECT fStatus1 FROM StopReason WHERE fPLCNum = 2 AND fReportDay = @p0 AND fMinutes = 2", reportDay(vDay)))
-        Assert.Equal(2, count("StopReason"))
+        Assert.Equal(3, count("StopReason"))
     End Sub
 
     <Fact>
@@ -47,5 +49,10 @@ Public Class StopReasonTests
 
         Assert.Equal("Power cut", App.Settings.stopReason(App.Settings.stopReason.Count - 1))
         Assert.Equal(6, App.Settings.stopReason.Count)
+
+        ' A list that cannot be written says so.
+        Dim vFile As String = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
+        IO.File.WriteAllText(vFile, IO.File.ReadAllText(vFile).Replace("""stopReason""", """stopReasons"""))
+        Assert.StartsWith("Save error", Assert.Single(answering(Sub() click(New FMStopReasonOptionsConfig, "xSave_Click"))))
     End Sub
 End Class
