@@ -8,8 +8,8 @@ using Xunit;
 namespace PelvoTro.Report5ElementC.Entitys.Tests
 {
     /// <summary>
-    /// 003's data-access classes through the data-access stand-in, against the SQL Server stand-in
-    /// that tests/run starts (its own database, EntitysTests).
+    /// The entity library's data-access classes through the data-access stand-in, against the SQL
+    /// Server stand-in that tests/run starts (its own database, EntitysTests).
     /// </summary>
     public class DataAccessTests
     {
