@@ -14,7 +14,7 @@ Public Class FMUDReport
     Dim _endTime As DateTime
     
 
-    Private Sub FrmPrintRecipe_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub FMUDReport_Load(sender As Object, e As EventArgs) Handles Me.Load
         xDateTimeBegin.Value = DateTime.Today.AddMonths(-1)
         xDateTimeEnd.Value = DateTime.Today
 
@@ -180,7 +180,7 @@ Public Class FMUDReport
         Return New HandleResult(Of ReportParameterCalc)(Mana.ShareModel.EMHandleResult.Succeed, lReportParameterCalc)
     End Function
 
-    Private Sub xDateTimeInput_ValueChanged(sender As Object, e As EventArgs) Handles xDateTimeBegin.ValueChanged
+    Private Sub xDateTimeBegin_ValueChanged(sender As Object, e As EventArgs) Handles xDateTimeBegin.ValueChanged
         If Not _load Then
             Return
         End If

@@ -22,7 +22,7 @@ Public Class FrmLogin
         Dim vUser As New UserRule
         Dim vResult As HandleResult(Of String)
         If mChangeMode Then
-            vResult = vUser.chaneUser(txtUserName.Text, txtPassword.Text, xAutoLogin.Checked)
+            vResult = vUser.changeUser(txtUserName.Text, txtPassword.Text, xAutoLogin.Checked)
         Else
             vResult = vUser.createUser(txtUserName.Text, txtPassword.Text)
             If vResult.mResult = EMHandleResult.success AndAlso xAutoLogin.Checked <> My.Settings.autoLogin Then

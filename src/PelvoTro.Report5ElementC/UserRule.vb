@@ -53,7 +53,7 @@ Public Class UserRule
     End Function
 
 
-    Public Function chaneUser(ByVal userName As String, ByVal pwd As String, ByVal pAutoLogin As Boolean) As Mana.ShareModel.HandleResult(Of String)
+    Public Function changeUser(ByVal userName As String, ByVal pwd As String, ByVal pAutoLogin As Boolean) As Mana.ShareModel.HandleResult(Of String)
         Dim appConfig As New ConfigProxy
         appConfig.setApplicationSettingValue("userName", userName)
         appConfig.setApplicationSettingValue("userPassword", pwd)
