@@ -12,7 +12,7 @@ Public Class GlobalTimer
     Dim _halfMinuteLast As Date
 
     Public Event eOverHalfHour As EventHandler
-    Dim _hourLast As Date
+    Dim _halfHourLast As Date
 
     Public Event eOverDay As EventHandler
     Dim _dayLast As Date
@@ -27,7 +27,7 @@ Public Class GlobalTimer
     Public Function init() As Boolean
         Dim lv_Now As Date = Date.Now
         _halfMinuteLast = lv_Now
-        _hourLast = lv_Now
+        _halfHourLast = lv_Now
         _dayLast = lv_Now
         mInitOK = True
 
@@ -75,8 +75,8 @@ Public Class GlobalTimer
         Try
             _doing = True
             Dim lv_Now As Date = DateTime.Now
-            Dim lv_last As TimeSpan = lv_Now.Subtract(_dayLast)
-            Dim lv_lastHalfHour As TimeSpan = lv_Now.Subtract(_hourLast)
+            Dim lv_lastDay As TimeSpan = lv_Now.Subtract(_dayLast)
+            Dim lv_lastHalfHour As TimeSpan = lv_Now.Subtract(_halfHourLast)
             Dim lv_lastHalfMinute As TimeSpan = lv_Now.Subtract(_halfMinuteLast)
 
             ' A tick in the first two seconds of a half minute fires, so a tick that skips second 0
@@ -96,7 +96,7 @@ Public Class GlobalTimer
             ' 10:30:00.
             If lv_lastHalfHour.TotalMinutes > 1 Then
                 If lv_Now.Minute = 0 OrElse lv_Now.Minute = 30 Then
-                    _hourLast = lv_Now
+                    _halfHourLast = lv_Now
                     If Not eOverHalfHourEvent Is Nothing Then
                         System.Threading.ThreadPool.QueueUserWorkItem(AddressOf Me.raiseHalfHour)
                     End If
@@ -105,7 +105,7 @@ Public Class GlobalTimer
 
             ' Not tied to the clock: fires once more than 24 hours have passed since init or the
             ' last firing.
-            If lv_last.TotalHours > 24 Then
+            If lv_lastDay.TotalHours > 24 Then
                 If Not eOverDayEvent Is Nothing Then
                     _dayLast = lv_Now
                     System.Threading.ThreadPool.QueueUserWorkItem(AddressOf Me.raiseDay)
@@ -162,7 +162,7 @@ Public Class GlobalTimer
             End If
             _Timer = Nothing
             _halfMinuteLast = Nothing
-            _hourLast = Nothing
+            _halfHourLast = Nothing
             _dayLast = Nothing
         End If
         Me.disposedValue = True

@@ -7,7 +7,7 @@ Public Class GlobalTimer
     Event eOverHalfMinute As EventHandler
     Dim _halfMinuteLast As Date
     Event eOverHalfHour As EventHandler
-    Dim _hourLast As Date
+    Dim _halfHourLast As Date
     Event eOverDay As EventHandler
     Dim _dayLast As Date
 
@@ -20,7 +20,7 @@ Public Class GlobalTimer
     Public Function init() As Boolean
         Dim now As Date = Date.Now
         _halfMinuteLast = now
-        _hourLast = now
+        _halfHourLast = now
         _dayLast = now
         mInitOK = True
     End Function
@@ -53,11 +53,11 @@ Public Class GlobalTimer
         Try
             _doing = True
             Dim now As Date = Date.Now
-            Dim ts = (now.Subtract(_halfMinuteLast))
+            Dim sinceHalfMinute = now.Subtract(_halfMinuteLast)
             ' A tick in the first two seconds of a half minute fires, so a tick that skips :00 or
             ' :30 still fires at the next second; over two seconds since the last fire stops a
             ' second tick in those two seconds from firing again.
-            If ts.TotalSeconds > 2 AndAlso now.Second Mod 30 < 2 Then
+            If sinceHalfMinute.TotalSeconds > 2 AndAlso now.Second Mod 30 < 2 Then
                 If Not eOverHalfMinuteEvent Is Nothing Then
                     ' The last time only advances when a listener is attached.
                     _halfMinuteLast = now
@@ -66,19 +66,19 @@ Public Class GlobalTimer
 
             End If
 
-            Dim ts2 = now.Subtract(_hourLast)
+            Dim sinceHalfHour = now.Subtract(_halfHourLast)
             ' Minute 0 or 30 lasts sixty ticks; the over-one-minute gap lets only the first of
             ' them fire.
-            If ts2.TotalMinutes > 1 AndAlso (now.Minute = 0 OrElse now.Minute = 30) Then
-                _hourLast = now
+            If sinceHalfHour.TotalMinutes > 1 AndAlso (now.Minute = 0 OrElse now.Minute = 30) Then
+                _halfHourLast = now
                 If Not eOverHalfHourEvent Is Nothing Then
                     ThreadPool.QueueUserWorkItem(AddressOf raiseHalfHour)
                 End If
             End If
 
-            Dim ts3 = (now.Subtract(_dayLast))
+            Dim sinceDay = now.Subtract(_dayLast)
             ' With init at 09:00, this fires on the first tick after 09:00 next day.
-            If ts3.TotalHours > 24 Then
+            If sinceDay.TotalHours > 24 Then
                 If Not eOverDayEvent Is Nothing Then
                     _dayLast = now
                     ThreadPool.QueueUserWorkItem(AddressOf raiseDay)
@@ -139,7 +139,7 @@ Public Class GlobalTimer
             _Timer = Nothing
 
             _halfMinuteLast = Nothing
-            _hourLast = Nothing
+            _halfHourLast = Nothing
             _dayLast = Nothing
         End If
         Me.disposedValue = True
