@@ -21,17 +21,17 @@ namespace PelvoTro.Report5ElementC.Entitys
         /// </summary>
         public void saveValue(String pName, Object pValue)
         {
-            using (RegistryKey key2 = this.getMyKey(true))
+            using (RegistryKey key = this.getMyKey(true))
             {
-                key2.SetValue(pName, pValue);
+                key.SetValue(pName, pValue);
             }
         }
 
         public Object readValue(String pName)
         {
-            using (RegistryKey key2 = this.getMyKey(false))
+            using (RegistryKey key = this.getMyKey(false))
             {
-                return key2.GetValue(pName);
+                return key.GetValue(pName);
             }
         }
         /// <summary>
@@ -40,9 +40,9 @@ namespace PelvoTro.Report5ElementC.Entitys
         public Object readValue(String pName, Object pDefaultValue)
         {
             Object tmpObject;
-            using (RegistryKey key2 = this.getMyKey(false))
+            using (RegistryKey key = this.getMyKey(false))
             {
-                tmpObject = key2.GetValue(pName);
+                tmpObject = key.GetValue(pName);
             }
             if (tmpObject == null)
             {

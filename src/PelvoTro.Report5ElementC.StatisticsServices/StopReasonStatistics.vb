@@ -115,9 +115,9 @@ Public Class StopReasonStatistics
                 ' trailing stop run that has not ended stays in the list for the next cycle.
                 If (Me._PLCDataListDict(_LineIndex).submitRequird) Then
                     Using _daPMAII_PLC_Data As New DAPMAII_PLC_Data(_LineIndex, Me._ConnectionString)
-                        Dim _tmpdDataList As List(Of ETPMAII_PLC_Data) = Me._PLCDataListDict(_LineIndex).Where(Function(p) p.fStopReasonStatistics = True).ToList
+                        Dim _countedDataList As List(Of ETPMAII_PLC_Data) = Me._PLCDataListDict(_LineIndex).Where(Function(p) p.fStopReasonStatistics = True).ToList
                         '将数据的状态设置为已统计
-                        _daPMAII_PLC_Data.submit(_tmpdDataList)
+                        _daPMAII_PLC_Data.submit(_countedDataList)
                         Me._PLCDataListDict(_LineIndex).RemoveAll(Function(p) p.fStopReasonStatistics = True)
                         Me._PLCDataListDict(_LineIndex).recycle()
                     End Using
@@ -129,22 +129,20 @@ Public Class StopReasonStatistics
         Catch ex As Exception
             ' 记录日志
             My.Application.Log.WriteException(ex, TraceEventType.Error, "定时统计生产数据,出现错误", 106)
-        Finally
-
         End Try
     End Sub
     ''' <summary>
     ''' 生成停车原因
     ''' </summary>
     Private Function createStopReason(ByVal pIndex As Integer, ByVal pDataList As DBList(Of ETPMAII_PLC_Data)) As HandleResult(Of List(Of ETStopReason))
-        Dim _StopThoughtput As Integer = My.MySettings.Default.stopThroughput
+        Dim _StopThroughput As Integer = My.MySettings.Default.stopThroughput
         Dim _StopReasonList As New List(Of ETStopReason)
         Dim _tmpStopData As New DBList(Of ETPMAII_PLC_Data)
         Dim _isStopReason As Boolean = False
 
         For Each _Data As ETPMAII_PLC_Data In pDataList
             ' A throughput equal to the threshold also counts as stopped.
-            If _Data.fActualThroughput <= _StopThoughtput Then
+            If _Data.fActualThroughput <= _StopThroughput Then
                 _tmpStopData.Add(_Data)
                 If _isStopReason = False Then _isStopReason = True
             Else
@@ -179,30 +177,30 @@ Public Class StopReasonStatistics
         ' An empty run yields 无需处理 and no stop record.
         If (pStopDataList Is Nothing OrElse pStopDataList.Count = 0) Then Return New HandleResult(Of ETStopReason)(EMHandleResult.无需处理)
         Dim _StopReason As ETStopReason = Nothing
-        Dim _TotalSecons As Integer = 0
+        Dim _TotalSeconds As Integer = 0
         For Each _Data As ETPMAII_PLC_Data In pStopDataList
 
             ' The first record of the run supplies the start date and time, formatted with the
             ' current culture.
-            If _TotalSecons = 0 Then
+            If _TotalSeconds = 0 Then
                 _StopReason = New ETStopReason(pIndex, _ReportDay)
                 _StopReason.fDate = _Data.fSaveTime.ToShortDateString
                 _StopReason.fTime = _Data.fSaveTime.ToLongTimeString
             End If
             '增加秒数
 
-            _TotalSecons += My.Settings.insertDataIntervalSecond
+            _TotalSeconds += My.Settings.insertDataIntervalSecond
 
             ' Holds the running total of seconds up to this record, not the length of the whole
             ' stop.
-            _Data.mStopSecond = _TotalSecons
+            _Data.mStopSecond = _TotalSeconds
             _Data.fStopReasonStatistics = True
             _Data.autoSetChanged()
         Next
 
         If _StopReason IsNot Nothing Then
             '根据秒数计算分钟
-            _StopReason.fMinutes = CInt(Math.Floor(_TotalSecons / 60))
+            _StopReason.fMinutes = CInt(Math.Floor(_TotalSeconds / 60))
             Return New HandleResult(Of ETStopReason)(EMHandleResult.读取成功, _StopReason)
         End If
         Return New HandleResult(Of ETStopReason)(EMHandleResult.读取失败)

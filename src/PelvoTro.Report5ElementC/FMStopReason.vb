@@ -42,12 +42,12 @@ Public Class FMStopReason
         If xComboLineNumber.SelectedIndex < 0 Then Exit Sub
         ' Line numbers are the list position plus one, so allLine must be ordered by PLC number.
         Dim line As Integer = xComboLineNumber.SelectedIndex + 1
-        Using ladpter As New DAStopReason(My.mConnectionManager.currentConnectionString)
-            ladpter.mCondition.fPLCNum = line
+        Using lAdapter As New DAStopReason(My.mConnectionManager.currentConnectionString)
+            lAdapter.mCondition.fPLCNum = line
             ' Year*10000+Month*100+Day gives a yyyymmdd integer. It must match the value
             ' createStopReasonSecond writes to fReportDay.
-            ladpter.mCondition.fReportDay = xDateTimeInput.Value.Year * 10000 + xDateTimeInput.Value.Month * 100 + xDateTimeInput.Value.Day
-            ETStopReasonBindingSource.DataSource = ladpter.mFunctions.getListByCondition("DayByOnePLC")
+            lAdapter.mCondition.fReportDay = xDateTimeInput.Value.Year * 10000 + xDateTimeInput.Value.Month * 100 + xDateTimeInput.Value.Day
+            ETStopReasonBindingSource.DataSource = lAdapter.mFunctions.getListByCondition("DayByOnePLC")
         End Using
     End Sub
 
@@ -59,15 +59,15 @@ Public Class FMStopReason
         Using stopReasonTable As New DAStopReason(My.mConnectionManager.currentConnectionString)
             ' li is 1-based to match the PLC numbering used by loadData.
             For li = 1 To My.MySettings.Default.allLine.Count
-                Dim linName = My.MySettings.Default.allLine(li - 1)
-                Dim handleC = createStopReasonSecond(li, pStopReasonDay)
-                If handleC.mResult = EMHandleResult.Success Then
-                    If handleC.mValue.Count > 0 Then
-                        stopReasonTable.insertAllAndSubmit(handleC.mValue)
+                Dim lineName = My.MySettings.Default.allLine(li - 1)
+                Dim result = createStopReasonSecond(li, pStopReasonDay)
+                If result.mResult = EMHandleResult.Success Then
+                    If result.mValue.Count > 0 Then
+                        stopReasonTable.insertAllAndSubmit(result.mValue)
                     End If
-                    My.Application.Log.WriteEntry("Generate " & linName & " stop reason successful", TraceEventType.Information, 401)
+                    My.Application.Log.WriteEntry("Generate " & lineName & " stop reason successful", TraceEventType.Information, 401)
                 Else
-                    My.Application.Log.WriteEntry("Generate " & linName & " stop reason failure", TraceEventType.Warning, 401)
+                    My.Application.Log.WriteEntry("Generate " & lineName & " stop reason failure", TraceEventType.Warning, 401)
                 End If
             Next
         End Using

@@ -87,15 +87,15 @@ Public Class ReportExport : Implements IDisposable
         Dim lDate As Date = DateTime.Now.AddYears(-1)
         ' Line numbers start at 1 and run to the count of configured lines.
         For i = 1 To My.Settings.allLine.Count
-            Using DAPMAII_PLC_Data As New DAPMAII_PLC_Data(i, MyExtender.mConnectionManager.currentConnectionString)
+            Using lData As New DAPMAII_PLC_Data(i, MyExtender.mConnectionManager.currentConnectionString)
                 ' The cutoff is exactly one year before now. Both the raw and the statistics
                 ' tables use it.
-                DAPMAII_PLC_Data.mCondition.fSaveTime = lDate
-                DAPMAII_PLC_Data.mFunctions.deleteByCondition("clearHistory")
+                lData.mCondition.fSaveTime = lDate
+                lData.mFunctions.deleteByCondition("clearHistory")
             End Using
-            Using DAPMAII_PLC_Data_Statistics As New DAPMAII_PLC_Data_Statistics(i, MyExtender.mConnectionManager.currentConnectionString)
-                DAPMAII_PLC_Data_Statistics.mCondition.fSaveTime = lDate
-                DAPMAII_PLC_Data_Statistics.mFunctions.deleteByCondition("clearHistory")
+            Using lStatistics As New DAPMAII_PLC_Data_Statistics(i, MyExtender.mConnectionManager.currentConnectionString)
+                lStatistics.mCondition.fSaveTime = lDate
+                lStatistics.mFunctions.deleteByCondition("clearHistory")
             End Using
         Next
     End Sub
