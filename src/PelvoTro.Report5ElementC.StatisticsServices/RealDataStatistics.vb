@@ -51,42 +51,35 @@ Public Class RealDataStatistics
     End Sub
 
     Public Sub run(ByVal sender As Object, ByVal e As EventArgs)
+        '实时数据统计
+        Dim lv_lineID As Integer
+        Dim lv_stime, lv_etime As Date
+        Dim lv_str As String
+        Dim lv_plc_data_Statistic As DAPMAII_PLC_Data_Statistics
 
         Try
-            '实时数据统计
-            Dim lv_lineID As Integer
-            Dim lv_stime, lv_etime As Date
-            Dim lv_str As String
-            Dim lv_plc_data_Statistic As DAPMAII_PLC_Data_Statistics
-            Dim lv_Ex As Exception
+            ' The window matches the half-hour period, so an event at 10:30 covers 10:00 to
+            ' 10:30. Every line uses the same window.
+            lv_stime = Date.Now.AddMinutes(-30)
+            lv_etime = Date.Now
 
-            Try
-                ' The window matches the half-hour period, so an event at 10:30 covers 10:00 to
-                ' 10:30. Every line uses the same window.
-                lv_stime = Date.Now.AddMinutes(-30)
-                lv_etime = Date.Now
+            For Each lv_str In My.Settings.allLine
+                ' A non-numeric entry throws here: earlier lines are done, later ones wait for
+                ' the next run, and the success entry is not written.
+                lv_lineID = CInt(lv_str)
 
-                For Each lv_str In My.Settings.allLine
-                    ' A non-numeric entry throws here: earlier lines are done, later ones wait for
-                    ' the next run, and the success entry is not written.
-                    lv_lineID = CInt(lv_str)
-
-                    lv_plc_data_Statistic = New DAPMAII_PLC_Data_Statistics(lv_lineID, My.Settings.myConnectionString1)
-                    Try
-                        lv_plc_data_Statistic.statistics(lv_stime, lv_etime)
-                    Finally
-                        If Not lv_plc_data_Statistic Is Nothing Then
-                            CType(lv_plc_data_Statistic, IDisposable).Dispose()
-                        End If
-                    End Try
-                Next
-                My.Application.Log.WriteEntry("定时统计生产数据,开始时间：" & lv_stime & "结束时间：" & lv_etime, TraceEventType.Information, 105)
-            Catch ex As Exception
-                lv_Ex = ex
-                My.Application.Log.WriteException(ex, TraceEventType.Error, "定时统计生产数据,出现错误", 106)
-            End Try
-        Finally
-
+                lv_plc_data_Statistic = New DAPMAII_PLC_Data_Statistics(lv_lineID, My.Settings.myConnectionString1)
+                Try
+                    lv_plc_data_Statistic.statistics(lv_stime, lv_etime)
+                Finally
+                    If Not lv_plc_data_Statistic Is Nothing Then
+                        lv_plc_data_Statistic.Dispose()
+                    End If
+                End Try
+            Next
+            My.Application.Log.WriteEntry("定时统计生产数据,开始时间：" & lv_stime & "结束时间：" & lv_etime, TraceEventType.Information, 105)
+        Catch ex As Exception
+            My.Application.Log.WriteException(ex, TraceEventType.Error, "定时统计生产数据,出现错误", 106)
         End Try
     End Sub
 End Class

@@ -45,13 +45,4 @@ Public Class ConnectionManager
             If My.mAppEvents IsNot Nothing Then My.mAppEvents.raiseSelectedTempDatabaseFile()
         End Set
     End Property
-
-    ''' <summary>
-    ''' The history view is read only.
-    ''' </summary>
-    Public ReadOnly Property dbLock() As Boolean
-        Get
-            Return _UseBackupDatabase
-        End Get
-    End Property
 End Class

@@ -1,5 +1,4 @@
 Imports Mana.ShareModel
-Imports Mana.Linq
 Imports System.Security.AccessControl
 Imports System.Data.SqlClient
 Imports System.Runtime
@@ -11,14 +10,9 @@ Public Class FMStopReasonOptionsConfig
         loadData()
     End Sub
     Private Sub loadData()
-        Dim stopReason As StringCollection
-        stopReason = My.Settings.stopReason
-        Dim stopReasonStr As String
-        Dim enumerator = stopReason.GetEnumerator()
-        While enumerator.MoveNext()
-            stopReasonStr = enumerator.Current
+        For Each stopReasonStr As String In My.Settings.stopReason
             DataGridViewX1.Rows.Add(New Object() {stopReasonStr})
-        End While
+        Next
     End Sub
 
 

@@ -1,4 +1,3 @@
-#Region " C0de "
 Imports System
 Imports System.Collections.Generic
 Imports System.IO
@@ -27,7 +26,6 @@ Public Class FrmDBRestore
                 MsgBox(My.Resources.canNotOpenConnection & ex.Message, MsgBoxStyle.OkOnly, My.Application.Info.Title)
                 Exit Sub
             End Try
-            Dim tmpDbName As String = cmd.Connection.Database
             ' The lock is held for the whole restore, so any code that takes mLockConnection
             ' waits until the restore finishes.
             SyncLock (My.mConnectionManager.mLockConnection)
@@ -164,4 +162,3 @@ Public Class FrmDBRestore
     End Sub
 
 End Class
-#End Region

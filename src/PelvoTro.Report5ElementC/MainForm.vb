@@ -94,7 +94,6 @@ Public Class MainForm
     ''' In client mode, users, stop reasons, backup and history are all disabled.
     ''' </summary>
     Private Sub checkControl()
-        Dim vRW As Boolean = Not mConnectionManager.dbLock
         xUsers.Enabled = Not My.Settings.runAsClient
         xStopReason.Enabled = Not My.Settings.runAsClient
         xBackup.Enabled = Not My.Settings.runAsClient
@@ -322,9 +321,6 @@ Public Class MainForm
     ''' keeps its own random walk.
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-
-        Dim vRandom As New Random
-        Dim vList As New List(Of ETPMAII_PLC_Data)
 
         With My.Settings
             Dim vAll = .allLine.Count

@@ -38,7 +38,7 @@ Public Class BackupTests
         Dim vSwitches As Integer = 0
         AddHandler App.mAppEvents.selectedTempDatabaseFile, Sub() vSwitches += 1
         switchHistory(True, vFile)
-        Assert.True(App.mConnectionManager.dbLock)
+        Assert.True(App.mConnectionManager.mUseBackupDatabase)
         Assert.Equal("at backup", comments())
         ' Backing up is refused while the history is shown.
         Assert.Equal({App.Resources.noAccessOnBackupMode}, answering(Sub() click(New MainForm, "xBackup_Click")))
