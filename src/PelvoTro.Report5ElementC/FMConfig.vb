@@ -23,10 +23,10 @@ Public Class FMConfig
         ' reportTime is stored as whole minutes after midnight, so 450 shows as 07:30; saveData
         ' writes it back with CInt(TotalMinutes).
         Me.xTimeSelector.SelectedTime = New TimeSpan(0, My.Settings.reportTime, 0)
-        Dim i() As String = My.Settings.displayLine.Split(",".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+        Dim lNames() As String = My.Settings.displayLine.Split(",".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
         ' An empty or missing list keeps the designer defaults, where every box is checked; the
         ' boxes are cleared only when at least one name is stored.
-        If i.Length > 0 Then
+        If lNames.Length > 0 Then
             '先将所有打勾的报表变量的checkbox勾去掉
             For Each lItem As DevComponents.DotNetBar.BaseItem In Me.xItemPanelLine.Items
                 If TypeOf lItem Is DevComponents.DotNetBar.CheckBoxItem Then
@@ -34,12 +34,12 @@ Public Class FMConfig
                 End If
             Next
             '设置该配置的所有报表变量的checkbox勾上
-            For Each ln As String In i
+            For Each ln As String In lNames
                 setLineCheckbox(ln)
             Next
         End If
-        i = My.Settings.displayValue.Split(",".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
-        If i.Length > 0 Then
+        lNames = My.Settings.displayValue.Split(",".ToCharArray, StringSplitOptions.RemoveEmptyEntries)
+        If lNames.Length > 0 Then
             '先将所有打勾的报表变量的checkbox勾去掉
             For Each lItem As DevComponents.DotNetBar.BaseItem In Me.xItemPanelValue.Items
                 If TypeOf lItem Is DevComponents.DotNetBar.CheckBoxItem Then
@@ -47,7 +47,7 @@ Public Class FMConfig
                 End If
             Next
             '设置该配置的所有报表变量的checkbox勾上
-            For Each ln As String In i
+            For Each ln As String In lNames
                 setValueCheckbox(ln)
             Next
         End If
@@ -79,9 +79,9 @@ Public Class FMConfig
             My.MyExtender.mRegistry.saveValue("reportTime", CInt(Me.xTimeSelector.SelectedTime.TotalMinutes))
             '保存当前所有打勾的报表变量
             Dim lLines As New List(Of String)
-            For i1 As Integer = 0 To Me.xItemPanelLine.Items.Count - 1
-                If TypeOf Me.xItemPanelLine.Items(i1) Is DevComponents.DotNetBar.CheckBoxItem Then
-                    Dim cbItem As DevComponents.DotNetBar.CheckBoxItem = CType(Me.xItemPanelLine.Items(i1), DevComponents.DotNetBar.CheckBoxItem)
+            For i As Integer = 0 To Me.xItemPanelLine.Items.Count - 1
+                If TypeOf Me.xItemPanelLine.Items(i) Is DevComponents.DotNetBar.CheckBoxItem Then
+                    Dim cbItem As DevComponents.DotNetBar.CheckBoxItem = CType(Me.xItemPanelLine.Items(i), DevComponents.DotNetBar.CheckBoxItem)
                     If cbItem.Checked Then
                         ' Tags are joined with commas, so a Tag containing a comma would come back
                         ' as two names.

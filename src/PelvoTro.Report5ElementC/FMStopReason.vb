@@ -27,7 +27,7 @@ Public Class FMStopReason
         FStatus1DataGridViewTextBoxColumn.DataSource = My.MySettings.Default.stopReason
         FStatus2DataGridViewTextBoxColumn.DataSource = My.MySettings.Default.stopReason
         FStatus3DataGridViewTextBoxColumn.DataSource = My.MySettings.Default.stopReason
-        DirectCast(xComboLineNumber, DevComponents.DotNetBar.ComboBoxItem).ComboBoxEx.DataSource = My.MySettings.Default.allLine
+        xComboLineNumber.ComboBoxEx.DataSource = My.MySettings.Default.allLine
         If xComboLineNumber.Items.Count > 0 Then
             xComboLineNumber.SelectedIndex = 0
         End If
